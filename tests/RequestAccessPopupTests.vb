@@ -49,7 +49,7 @@ Public Class RequestAccessPopupTests
     End Function
 
     <Test>
-    Public Sub ServesThePageWithItsMarkupAndResources()
+    Public Sub WholeListPopupIsServedWithItsMarkupTheListAndOnlyItsAdministrators()
         Using client = SignedIn()
             Dim html As String = client.GetStringAsync(Popup & "?PasswordListID=1").Result
             StringAssert.Contains("Request Password List Access", html)
@@ -64,13 +64,6 @@ Public Class RequestAccessPopupTests
             For Each resource In {"/App_Themes/stylesheet-8000.css", "/App_JScript/jquery-1.9.1.min.js", "/App_JScript/cs_library-8000.min.js", "/images/black-request-access-16.png"}
                 Assert.IsTrue(client.GetAsync(Site & resource).Result.IsSuccessStatusCode, resource)
             Next
-        End Using
-    End Sub
-
-    <Test>
-    Public Sub WholeListPopupShowsTheListAndOnlyItsAdministrators()
-        Using client = SignedIn()
-            Dim html As String = client.GetStringAsync(Popup & "?PasswordListID=1").Result
             StringAssert.Contains("To request access to the Password List <strong>'Network Devices'</strong>", html)
             StringAssert.Contains("<span id=""MainPanel_PasswordList"">Network Devices</span>&nbsp;<span id=""MainPanel_Description1"">Routers, switches and firewalls</span>", html)
             StringAssert.Contains("<span id=""MainPanel_Permissions"">View</span>", html)
