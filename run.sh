@@ -53,6 +53,6 @@ if [ "${1:-}" = test ]; then
   dotnet build tests/Tests.vbproj -nologo -v q
   mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/nunit.consolerunner/3.22.0/tools/nunit3-console.exe tests/bin/Debug/net48/Tests.dll --inprocess --noresult
 else
-  echo "Serving http://127.0.0.1:8080/passwords/shared/requestaccesspopup.aspx; Ctrl-C stops it."
+  echo "Serving http://127.0.0.1:8080/passwords/shared/requestaccesspopup.aspx?PasswordListID=1 (sign in as alice, password: password); Ctrl-C stops it."
   wait
 fi
