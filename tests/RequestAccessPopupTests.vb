@@ -20,10 +20,10 @@ Public Class RequestAccessPopupTests
         Return client
     End Function
 
-    ' Posts the form back as a browser does when eventTarget's link is clicked.
-    Private Shared Function PostBack(ByVal client As HttpClient, ByVal url As String, ByVal html As String, ByVal eventTarget As String, ByVal reason As String, ByVal sendTo As String) As String
+    ' Opens the popup at url, then posts its form back as a browser does when eventTarget's link is clicked.
+    Private Shared Function PostBack(ByVal client As HttpClient, ByVal url As String, ByVal eventTarget As String, ByVal reason As String, ByVal sendTo As String) As String
         Dim fields As New Dictionary(Of String, String)
-        For Each hidden As Match In Regex.Matches(html, "<input type=""hidden"" name=""([^""]*)"" id=""[^""]*"" value=""([^""]*)""")
+        For Each hidden As Match In Regex.Matches(client.GetStringAsync(url).Result, "<input type=""hidden"" name=""([^""]*)"" id=""[^""]*"" value=""([^""]*)""")
             fields(hidden.Groups(1).Value) = WebUtility.HtmlDecode(hidden.Groups(2).Value)
         Next
         fields("__EVENTTARGET") = eventTarget
@@ -88,7 +88,7 @@ Public Class RequestAccessPopupTests
         Dim reason As String = "Router upgrade <tonight>" & vbCrLf & "ticket " & Guid.NewGuid().ToString()
         Using client = SignedIn()
             Dim url As String = Popup & "?PasswordListID=1&PasswordID=1"
-            Dim html As String = PostBack(client, url, client.GetStringAsync(url).Result, "MainPanel$SubmitButton", reason, "3")
+            Dim html As String = PostBack(client, url, "MainPanel$SubmitButton", reason, "3")
             StringAssert.IsMatch("CDATA\[\s*CloseWindow\(\);", html)
         End Using
         Assert.AreEqual("1|1|1|3|View", Scalar("SELECT concat_ws('|', PasswordListID, PasswordID, RequestedByUserID, SentToUserID, Permission) FROM AccessRequests WHERE Reason = @p0", reason))
@@ -100,7 +100,7 @@ Public Class RequestAccessPopupTests
             Dim url As String = Popup & "?PasswordListID=2"
             Dim before As Long = RequestCount()
             For Each reason In {"", "   "}
-                Dim html As String = PostBack(client, url, client.GetStringAsync(url).Result, "MainPanel$SubmitButton", reason, "4")
+                Dim html As String = PostBack(client, url, "MainPanel$SubmitButton", reason, "4")
                 StringAssert.DoesNotMatch("CDATA\[\s*CloseWindow\(\);", html)
             Next
             Assert.AreEqual(before, RequestCount())
@@ -112,7 +112,7 @@ Public Class RequestAccessPopupTests
         Using client = SignedIn()
             Dim url As String = Popup & "?PasswordListID=2"
             Dim before As Long = RequestCount()
-            PostBack(client, url, client.GetStringAsync(url).Result, "MainPanel$CancelButton", "changed my mind", "4")
+            PostBack(client, url, "MainPanel$CancelButton", "changed my mind", "4")
             Assert.AreEqual(before, RequestCount())
         End Using
     End Sub
