@@ -44,7 +44,7 @@ Namespace ASP
         End Property
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control2() As HtmlLink
+        Private Function __BuildControlStylesheetLink() As HtmlLink
             Dim __ctrl As HtmlLink
             __ctrl = New HtmlLink()
             __ctrl.Href = "~/App_Themes/stylesheet-8000.css"
@@ -54,7 +54,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control3() As HtmlTitle
+        Private Function __BuildControlPageTitle() As HtmlTitle
             Dim __ctrl As HtmlTitle
             __ctrl = New HtmlTitle()
             Return __ctrl
@@ -97,7 +97,7 @@ Namespace ASP
             __ctrl = New HtmlHead("head")
             Me.Head1 = __ctrl
             __ctrl.ID = "Head1"
-            Dim linkControl As HtmlLink = Me.__BuildControl__control2()
+            Dim linkControl As HtmlLink = Me.__BuildControlStylesheetLink()
             Dim titleControl As HtmlTitle
             Dim headLiteral As Literal
             Dim codeBlock As Global.Telerik.Web.UI.RadCodeBlock
@@ -107,7 +107,7 @@ Namespace ASP
             ' script calls $(document).ready. Moving RadCodeBlock1 above this literal would run it
             ' before $ exists.
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "<script type=""text/javascript"" src=""/App_JScript/jquery-1.9.1.min.js""></script>" & vbCrLf & "<script type=""text/javascript"" src=""/App_JScript/cs_library-8000.min.js""></script>" & vbCrLf & "    "))
-            titleControl = Me.__BuildControl__control3()
+            titleControl = Me.__BuildControlPageTitle()
             __parser.AddParsedSubObject(titleControl)
             headLiteral = Me.__BuildControllitHead()
             __parser.AddParsedSubObject(headLiteral)
