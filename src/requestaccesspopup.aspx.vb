@@ -354,20 +354,6 @@ Namespace ASP
             Me.MainPanel = __ctrl
             __ctrl.ApplyStyleSheetSkin(Me)
             __ctrl.ID = "MainPanel"
-            Dim titleImage As Image
-            Dim sendRequestTo As Global.Telerik.Web.UI.RadComboBox
-            Dim reasonValidator As RequiredFieldValidator
-            Dim summary As ValidationSummary
-            Dim submitLink As LinkButton
-            Dim cancelLink As LinkButton
-            Dim introBlock As Global.Telerik.Web.UI.RadCodeBlock
-            Dim passwordListLabel As Label
-            Dim description1Label As Label
-            Dim titleLabel As Label
-            Dim description2Label As Label
-            Dim permissionsLabel As Label
-            Dim userNameLabel As Label
-            Dim reasonBox As TextBox
             Dim __parser As IParserAccessor
             ' The panel fills 100% of its container in both directions, so its size follows
             ' outerPageContainer.
@@ -378,51 +364,37 @@ Namespace ASP
             ' The opening divs here are closed by later literals and resource slices. Adding or
             ' removing a div means keeping the pairs balanced across those pieces.
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        <div id=""innerPageContainer"" class=""innerPageContainer"">" & vbCrLf & "     <div id=""paddingContainer"" class=""paddingContainer"">" & vbCrLf & "    <div class=""title"">"))
-            titleImage = Me.__BuildControlImage2()
-            __parser.AddParsedSubObject(titleImage)
+            __parser.AddParsedSubObject(Me.__BuildControlImage2())
             __parser.AddParsedSubObject(New LiteralControl("&nbsp;&nbsp;Request Password List Access</div> " & vbCrLf & "    <div class=""line"" style=""width: 270px;""></div>  " & vbCrLf & "        <div style=""padding: 10px; padding-top: 20px;"">" & vbCrLf & "                        "))
-            introBlock = Me.__BuildControlRadCodeBlock3()
-            __parser.AddParsedSubObject(introBlock)
+            __parser.AddParsedSubObject(Me.__BuildControlRadCodeBlock3())
             ' The resource slices are contiguous and follow markup order. For example, the head
             ' slice starts at 1436 and is 414 long, so this one starts at 1436 + 414 = 1850. The
             ' slices continue through 4009 + 383 = 4392. Moving or inserting markup shifts every
             ' later offset.
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1850, 561, True))
-            passwordListLabel = Me.__BuildControlPasswordList()
-            __parser.AddParsedSubObject(passwordListLabel)
+            __parser.AddParsedSubObject(Me.__BuildControlPasswordList())
             __parser.AddParsedSubObject(New LiteralControl("&nbsp;"))
-            description1Label = Me.__BuildControlDescription1()
-            __parser.AddParsedSubObject(description1Label)
+            __parser.AddParsedSubObject(Me.__BuildControlDescription1())
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2411, 306, True))
-            titleLabel = Me.__BuildControlTitle()
-            __parser.AddParsedSubObject(titleLabel)
+            __parser.AddParsedSubObject(Me.__BuildControlTitle())
             __parser.AddParsedSubObject(New LiteralControl("&nbsp;"))
-            description2Label = Me.__BuildControlDescription2()
-            __parser.AddParsedSubObject(description2Label)
+            __parser.AddParsedSubObject(Me.__BuildControlDescription2())
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2717, 303, True))
-            permissionsLabel = Me.__BuildControlPermissions()
-            __parser.AddParsedSubObject(permissionsLabel)
+            __parser.AddParsedSubObject(Me.__BuildControlPermissions())
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3020, 302, True))
-            userNameLabel = Me.__BuildControlUserName()
-            __parser.AddParsedSubObject(userNameLabel)
+            __parser.AddParsedSubObject(Me.__BuildControlUserName())
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3322, 334, True))
-            reasonBox = Me.__BuildControlReason()
-            __parser.AddParsedSubObject(reasonBox)
+            __parser.AddParsedSubObject(Me.__BuildControlReason())
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3656, 353, True))
-            sendRequestTo = Me.__BuildControlSendRequestToComboBox()
-            __parser.AddParsedSubObject(sendRequestTo)
+            __parser.AddParsedSubObject(Me.__BuildControlSendRequestToComboBox())
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4009, 383, True))
-            reasonValidator = Me.__BuildControlRequiredFieldValidator1()
-            __parser.AddParsedSubObject(reasonValidator)
+            __parser.AddParsedSubObject(Me.__BuildControlRequiredFieldValidator1())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        "))
-            summary = Me.__BuildControlValidationSummary1()
-            __parser.AddParsedSubObject(summary)
+            __parser.AddParsedSubObject(Me.__BuildControlValidationSummary1())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "     <div id=""popupFooter"" class=""popupFooter"">" & vbCrLf & "        "))
-            submitLink = Me.__BuildControlSubmitButton()
-            __parser.AddParsedSubObject(submitLink)
+            __parser.AddParsedSubObject(Me.__BuildControlSubmitButton())
             __parser.AddParsedSubObject(New LiteralControl(vbTab & vbCrLf & "        "))
-            cancelLink = Me.__BuildControlCancelButton()
-            __parser.AddParsedSubObject(cancelLink)
+            __parser.AddParsedSubObject(Me.__BuildControlCancelButton())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    </div> " & vbCrLf & "    "))
             Return __ctrl
         End Function
